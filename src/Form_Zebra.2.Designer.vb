@@ -1,0 +1,52 @@
+Partial Class Form_Zebra
+    Inherits JK_Bibliotekax_4.Form_Pusta
+
+    Friend WithEvents Panel2 As Panel
+    Friend WithEvents RB_Ilosc_Z_Reka As RadioButton
+    Friend WithEvents RB_Ilosc_Z_Dok As RadioButton
+    Public WithEvents DGV_Elem As DataGridView
+    Friend WithEvents RB_PZ As RadioButton
+    Friend WithEvents RB_PW As RadioButton
+    Friend WithEvents Panel1 As Panel
+    Friend WithEvents TableLayoutPanel2 As TableLayoutPanel
+    Friend WithEvents TableLayoutPanel3 As TableLayoutPanel
+    Friend WithEvents SplitContainer1 As SplitContainer
+    Friend WithEvents Panel3 As Panel
+    Public WithEvents DGV_Dok As DataGridView
+    Friend WithEvents TableLayoutPanel1 As TableLayoutPanel
+    Friend WithEvents Panel4 As Panel
+    Public WithEvents Button_Drukuj As Button
+    Public WithEvents Button_Odswiez As Button
+    Friend WithEvents ComboBox_Etykieta As ComboBox
+    Friend WithEvents Label1 As Label
+    Friend WithEvents TSP1 As ToolStripProgressBar
+    Public WithEvents Button_Szukaj As Button
+    Friend WithEvents TextBox_Szukaj As TextBox
+    Friend WithEvents RB_FZ As RadioButton
+    Friend WithEvents RB_FS As RadioButton
+    Friend WithEvents RB_WZ As RadioButton
+    Friend WithEvents RB_RW As RadioButton
+    Friend WithEvents RB_PA As RadioButton
+    Friend WithEvents Label2 As Label
+    Friend WithEvents ComboBox_Firma As ComboBox
+    Friend WithEvents RB_BO As RadioButton
+    Friend WithEvents RB_Cennik As RadioButton
+    Public WithEvents Button_Filtruj As Button
+    Public WithEvents Button_FiltrujKasuj As Button
+    Friend WithEvents TextBox_SzukajElem As TextBox
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents RB_RWS As RadioButton
+    Friend WithEvents RB_PWP As RadioButton
+    Friend WithEvents Label3 As Label
+    Friend WithEvents ComboBox_Magazyn As ComboBox
+    Friend WithEvents RB_Ilosc_Dost As RadioButton
+    Friend WithEvents RB_RO As RadioButton
+    Friend WithEvents RB_MM As RadioButton
+    Public WithEvents Button1 As Button
+    Friend WithEvents NumericUpDown_Domyslnie As NumericUpDown
+    Friend WithEvents CheckBox1 As CheckBox
+    Friend WithEvents ToolTip1 As ToolTip
+    Friend WithEvents CheckBox_Nazyw_z_Dokumentu As CheckBox
+    Friend WithEvents DGV_DokumentID As DataGridViewTextBoxColumn
+    Friend WithEvents DGV_Dokument As DataGridViewTextBoxColumn
+End Class
