@@ -288,4 +288,28 @@ Partial Public Class Form_Zebra
 		End If
 	End Sub
 
+	''' <summary>
+	''' Lists the label templates of the company folder, the columns that the item search looks in,
+	''' and ends loading.
+	''' </summary>
+	Private Sub Pom__Load()
+		ComboBox_Etykieta.Items.Clear()
+		For Each plik_etykiety As String In System.IO.Directory.GetFiles(JK_LastChar(Rejestr_Odczytaj("Ścieżka do etykiet").ToString.Trim, "\") & ComboBox_Firma.Text.Trim, IIf(_Drukarka = "GODEX", "*.ezpx", "*.txt"))
+			ComboBox_Etykieta.Items.Add(System.IO.Path.GetFileName(plik_etykiety))
+		Next
+		If ComboBox_Etykieta.Items.Count > 0 Then ComboBox_Etykieta.SelectedIndex = 0
+
+		DGV_Elem_Filtrowanie.Clear()
+		For Each kolumna As DataGridViewColumn In DGV_Elem.Columns
+			DGV_Elem_Filtrowanie.Add(kolumna.HeaderText)
+		Next
+
+		_Load = False
+	End Sub
+
+	Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
+		Timer1.Stop()
+		Odswiez_DGV_Dok()
+	End Sub
+
 End Class

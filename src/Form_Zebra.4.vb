@@ -34,7 +34,7 @@ Partial Public Class Form_Zebra
 
             ' The template file is taken from a subfolder named by __OPT_Baza under the configured
             ' label path.
-            Dim sr As New System.IO.StreamReader(Rejestr_Odczytaj("Ścieżka do etykiet", False).ToString() & IIf(InStrRev(Rejestr_Odczytaj("Ścieżka do etykiet", False).ToString(), "\") = 1, "", "\") & __OPT_Baza & "\" & ComboBox_Etykieta.Text, kodowanie)
+            Dim sr As New System.IO.StreamReader(Rejestr_Odczytaj("Ścieżka do etykiet", False).ToString() & If(InStrRev(Rejestr_Odczytaj("Ścieżka do etykiet", False).ToString(), "\") = 1, "", "\") & __OPT_Baza & "\" & ComboBox_Etykieta.Text, kodowanie)
             Dim NOWA_Etykieta As String = sr.ReadToEnd()
 
             Dim Tekst As String

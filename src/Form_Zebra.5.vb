@@ -82,6 +82,34 @@ Partial Public Class Form_Zebra
         oddaj_spacje = Mid(_tekst, 1, InStrRev(_tekst, " "))
     End Function
 
+    ''' <summary>
+    ''' A database value as label text, "" for Nothing or DBNull. A whole template passes through it
+    ''' too, so the text is left unchanged.
+    ''' </summary>
+    Private Function Drukarka_Kodowanie(_wartosc As Object) As String
+        If IsNothing(_wartosc) OrElse IsDBNull(_wartosc) Then Return ""
+        Return _wartosc.ToString
+    End Function
+
+    ''' <summary>
+    ''' Each Polish letter becomes the character whose windows-1252 byte, the encoding the label file
+    ''' is written in, is the letter's code in the printer's DOS code page 852.
+    ''' </summary>
+    Private Function zmiana_kodowania_win_dos(_tekst As String) As String
+        Return zmiana_kodowania(_tekst, System.Text.Encoding.GetEncoding("windows-1252").GetString(New Byte() {&HA5, &H86, &HA9, &H88, &HE4, &HA2, &H98, &HAB, &HBE, &HA4, &H8F, &HA8, &H9D, &HE3, &HE0, &H97, &H8D, &HBD}))
+    End Function
+
+    Private Function zmiana_kodowania_bez_ogonkow(_tekst As String) As String
+        Return zmiana_kodowania(_tekst, "acelnoszzACELNOSZZ")
+    End Function
+
+    Private Function zmiana_kodowania(_tekst As String, _litery As String) As String
+        For i = 0 To _litery.Length - 1
+            _tekst = _tekst.Replace("ąćęłńóśźżĄĆĘŁŃÓŚŹŻ"(i), _litery(i))
+        Next
+        Return _tekst
+    End Function
+
     Private Sub Odswiez_DGV_Dok()
         If _Load Then Exit Sub
         If pom_typ_dok > 0 Then
