@@ -79,19 +79,19 @@ Partial Public Class Form_Zebra
         End If
     End Sub
 
-    Private Sub RB_Ilosc_Z_Dok_CheckedChanged(sender As Object, e As EventArgs) Handles RB_Ilosc_Z_Dok.CheckedChanged
+    Private Sub RB_Ilosc_Z_Dok_CheckedChanged(sender As Object, e As EventArgs) Handles RB_Ilosc_Z_Dok.CheckedChanged, RB_Ilosc_Z_Reka.CheckedChanged, RB_Ilosc_Dost.CheckedChanged, CheckBox_Nazyw_z_Dokumentu.CheckedChanged, ComboBox_Magazyn.SelectedIndexChanged, CheckBox1.CheckedChanged
         Odswiez_DGV_Elem()
     End Sub
 
-    Private Sub DGV_Dok_ColumnWidthChanged(sender As Object, e As DataGridViewColumnEventArgs) Handles DGV_Dok.ColumnWidthChanged
+    Private Sub DGV_Dok_ColumnWidthChanged(sender As Object, e As DataGridViewColumnEventArgs) Handles DGV_Dok.ColumnWidthChanged, DGV_Elem.ColumnWidthChanged
         If _Load Then Exit Sub
 
         ' Only the third field of the stored setting carries the width; it is never saved below
         ' the column's MinimumWidth.
         Dim pom_szer As String = "-1,-1," & IIf(e.Column.Width < e.Column.MinimumWidth, e.Column.MinimumWidth, e.Column.Width) & ",-1"
         ' The price-list mode gets its own key, so its column widths are kept apart from the other
-        ' mode.
-        JK_Bibliotekax_4.JK_Rejestry.Rejestr_ZapiszPath("Ustawienia okien", "DGV_Elem_" & IIf(RB_Cennik.Checked, "RB_Cennik_", "") & e.Column.Name, pom_szer, False)
+        ' mode. Each grid's widths are kept under its own name.
+        JK_Bibliotekax_4.JK_Rejestry.Rejestr_ZapiszPath("Ustawienia okien", sender.Name & "_" & IIf(RB_Cennik.Checked, "RB_Cennik_", "") & e.Column.Name, pom_szer, False)
     End Sub
 
     Private Sub DataGridView_SelectionChanged(sender As Object, e As EventArgs) Handles DGV_Dok.SelectionChanged
@@ -102,6 +102,18 @@ Partial Public Class Form_Zebra
 
     Private Sub Button_Odswiez_Click(sender As Object, e As EventArgs) Handles Button_Odswiez.Click
         Odswiez_DGV_Dok()
+    End Sub
+
+    Private Sub DGV_Elem_CellBeginEdit(sender As Object, e As DataGridViewCellCancelEventArgs) Handles DGV_Elem.CellBeginEdit
+        JK_CellBeginEdit(Me, sender, e)
+    End Sub
+
+    Private Sub DGV_Elem_CellValueChanged(sender As Object, e As DataGridViewCellEventArgs) Handles DGV_Elem.CellValueChanged
+        JK_CellValueChanged(Me, DGV_Elem, sender, e)
+    End Sub
+
+    Private Sub DGV_Elem_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs) Handles DGV_Elem.CellEndEdit
+        JK_CellEndEdit(Me, DGV_Elem, sender, e)
     End Sub
 
     ''' <summary>

@@ -426,6 +426,23 @@ Partial Public Class Form_Zebra
         Odswiez_DGV_Dok()
 
     End Sub
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+
+        TextBox_Szukaj.Text = ""
+        Odswiez_DGV_Dok()
+
+    End Sub
+    Private Sub Button_Filtruj_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Filtruj.Click
+
+        Odswiez_DGV_Elem()
+
+    End Sub
+    Private Sub Button_FiltrujKasuj_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_FiltrujKasuj.Click
+
+        TextBox_SzukajElem.Text = ""
+        Odswiez_DGV_Elem()
+
+    End Sub
 
     ''' <summary>
     ''' Each document radio button saves the choice, but only outside loading, so restoring it does
@@ -487,6 +504,43 @@ Partial Public Class Form_Zebra
 
             pom_typ_dok = 305
             Odswiez_DGV_Dok()
+        End If
+
+    End Sub
+    Private Sub RB_BO_MM_PWP_RO_RWS_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RB_BO.CheckedChanged, RB_MM.CheckedChanged, RB_PWP.CheckedChanged, RB_RO.CheckedChanged, RB_RWS.CheckedChanged
+        If sender.Checked Then
+
+            If _Load = False Then Zapamietaj_Rodzaj_Dok(sender)
+
+            Select Case sender.Name
+                Case "RB_BO" : pom_typ_dok = 310
+                Case "RB_MM" : pom_typ_dok = 312
+                Case "RB_PWP" : pom_typ_dok = 317
+                Case "RB_RO" : pom_typ_dok = 308
+                Case "RB_RWS" : pom_typ_dok = 318
+            End Select
+            Odswiez_DGV_Dok()
+        End If
+
+    End Sub
+
+    ''' <summary>
+    ''' The price-list mode: no document, the products with the stock of the chosen warehouse. Its
+    ''' controls are on only while it is chosen.
+    ''' </summary>
+    Private Sub RB_Cennik_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RB_Cennik.CheckedChanged
+        ComboBox_Magazyn.Enabled = RB_Cennik.Checked
+        RB_Ilosc_Dost.Enabled = RB_Cennik.Checked
+        RB_Ilosc_Fizyczna.Enabled = RB_Cennik.Checked
+        CheckBox_Dostepne.Enabled = RB_Cennik.Checked
+        If RB_Cennik.Checked Then
+
+            If _Load = False Then Zapamietaj_Rodzaj_Dok(sender)
+
+            pom_typ_dok = -1
+            Odswiez_DGV_Dok()
+            Odswiez_DGV_Elem()
+            Button_Drukuj.Enabled = True
         End If
 
     End Sub
