@@ -307,10 +307,11 @@ Partial Public Class Form_Zebra
                             Next
 
                             Dim Twr_ID As Integer = R_ELEM.Cells("DGV_Elem_ID").Value
+                            If RB_Cennik.Checked = False And TBL_TRE_INFO.Rows.Count > 0 Then Twr_ID = TBL_TRE_INFO.Rows(0)("TrE_TwrId")
                             Dim JM_elementu_dokumentu As String = ""
 
                             'jm z kartoteki towarow
-                            Dim TBL_TWR_INFO As DataTable = Tabela_Select("*", "CDN.Towary", "Twr_twrID = " & TRE_ID, "", False, 0)
+                            Dim TBL_TWR_INFO As DataTable = Tabela_Select("*", "CDN.Towary", "Twr_twrID = " & Twr_ID, "", False, 0)
 
                             For Each R_TWR_INFO As DataRow In TBL_TWR_INFO.Rows()
                                 Tekst = Tekst.Replace("@@twr_jm@@", Drukarka_Kodowanie(R_TWR_INFO("Twr_JM")))
@@ -322,7 +323,7 @@ Partial Public Class Form_Zebra
                                 ' Takes one alternative unit, the one with the lowest TwJZ_TwJZId,
                                 ' that matches the configured symbol and differs from the base
                                 ' unit. It is printed as "<alt unit> <M> = <L> <base unit>".
-                                Dim TBL_TWR_JMZ As DataTable = Tabela_Select("top (1) *", "CDN.TwrJMZ", "TwJZ_TwrID = " & TRE_ID & " and TwJZ_JM <> '" & JM_elementu_dokumentu.Replace("'", "''") & "' and TwJZ_JM = '" & JMZ_Etykiety.Replace("'", "''") & "' ", "TwJZ_TwJZId", False, 0)
+                                Dim TBL_TWR_JMZ As DataTable = Tabela_Select("top (1) *", "CDN.TwrJMZ", "TwJZ_TwrID = " & Twr_ID & " and TwJZ_JM <> '" & JM_elementu_dokumentu.Replace("'", "''") & "' and TwJZ_JM = '" & JMZ_Etykiety.Replace("'", "''") & "' ", "TwJZ_TwJZId", False, 0)
 
                                 If TBL_TWR_JMZ.Rows.Count > 0 Then
                                     For Each R_TWR_JMZ As DataRow In TBL_TWR_JMZ.Rows()
@@ -503,7 +504,7 @@ Partial Public Class Form_Zebra
 
                             ' @@JPK_V7@@ gets the code of kind 1 linked to the product, or is
                             ' removed when there is none.
-                            TBL_T_KodJPKV7_InnerJoin_KodJPKV7 = Tabela_Select("KV7_Kod", "CDN.Towary INNER JOIN CDN.KodyJPKV7 ON CDN.Towary.Twr_KV7ID = CDN.KodyJPKV7.KV7_KV7ID", "(CDN.KodyJPKV7.KV7_Rodzaj = 1) AND (CDN.Towary.Twr_TwrId = " & ID_DO_WYSZUKANIA & ")", "", False, 0)
+                            TBL_T_KodJPKV7_InnerJoin_KodJPKV7 = Tabela_Select("KV7_Kod", "CDN.Towary INNER JOIN CDN.KodyJPKV7 ON CDN.Towary.Twr_KV7ID = CDN.KodyJPKV7.KV7_KV7ID", "(CDN.KodyJPKV7.KV7_Rodzaj = 1) AND (CDN.Towary.Twr_TwrId = " & Twr_ID & ")", "", False, 0)
                             If TBL_T_KodJPKV7_InnerJoin_KodJPKV7.Rows.Count > 0 Then
                                 For Each R_KOD_JPKV7 As DataRow In TBL_T_KodJPKV7_InnerJoin_KodJPKV7.Rows()
                                     Tekst = Tekst.Replace("@@JPK_V7@@", Drukarka_Kodowanie(R_KOD_JPKV7("KV7_Kod") & ""))

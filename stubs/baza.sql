@@ -96,5 +96,6 @@ SELECT id, typ, nr, date_trunc('day', localtimestamp) - make_interval(days => dn
 INSERT INTO cdn.TraElem SELECT n.TrN_TrNID * 10 + e.lp, n.TrN_TrNID, e.lp, t.Twr_TwrId, t.Twr_Kod, t.Twr_Nazwa || e.dopisek, t.Twr_Opis, t.Twr_EAN, t.Twr_NumerKat, e.ilosc, t.Twr_Stawka, t.Twr_JM
  FROM cdn.TraNag n CROSS JOIN (VALUES (1, 1, 3, ' (z dok.)'), (2, 2, 2, ''), (3, 3, 0, '')) AS e (lp, twr, ilosc, dopisek) JOIN cdn.Towary t ON t.Twr_TwrId = e.twr
  WHERE n.TrN_TrNID = 1 OR e.lp < 3;
-UPDATE cdn.TraElem SET TrE_TwrId = 2, TrE_TwrKod = 'WODA05', TrE_TwrNazwa = 'Woda mineralna 0,5l', TrE_IloscJM = 4 WHERE TrE_TrEID = 41;
+UPDATE cdn.TraElem SET (TrE_TwrId, TrE_TwrKod, TrE_TwrNazwa, TrE_TwrOpis, TrE_TwrEAN, TrE_TwrNumerKat, TrE_Stawka, TrE_IloscJM) =
+ (SELECT Twr_TwrId, Twr_Kod, Twr_Nazwa, Twr_Opis, Twr_EAN, Twr_NumerKat, Twr_Stawka, 4 FROM cdn.Towary WHERE Twr_TwrId = 2) WHERE TrE_TrEID = 41;
 INSERT INTO cdn.TraElemAtr (TrA_TrEId, TrA_DeAId, TrA_Wartosc) VALUES (11, 2, 'czerwony'), (11, 3, '0');

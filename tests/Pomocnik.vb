@@ -18,12 +18,15 @@ Public Module Pomocnik
     Public Tekst As String = Nothing
     Public Pytania_O_Liczbe As Integer = 0
     Private Sterownik As Control
+    Private Osobny_Proces As Boolean = False
 
     Public Sub Main(args As String())
+        Console.OutputEncoding = Text.Encoding.UTF8
         Ustawienia(False)
         JK_Rejestry.Rejestr_Zapisz("Typ drukarki <ZEBRA/DATAMAX/GODEX>", Environment.GetEnvironmentVariable("DRUKARKA"))
+        If Environment.GetEnvironmentVariable("DRUKARKA") = "GODEX" Then JK_Rejestry.Rejestr_Zapisz("Ścieżka do drukarki", "godex")
         Odpowiadaj()
-        AddHandler Application.Idle, Sub() If Application.OpenForms.OfType(Of Form_Zebra).Any(Function(f) f.Visible) Then Console.WriteLine("OKNO") : Application.Exit()
+        Osobny_Proces = True
         GetType(Form_Zebra).Assembly.EntryPoint.Invoke(Nothing, New Object() {args})
     End Sub
 
@@ -67,6 +70,8 @@ Public Module Pomocnik
                 Dim Login As String() = If(Logowania.Count > 0, Logowania.Dequeue(), {"ADMIN", "admin1"})
                 f.Controls.OfType(Of TextBox)()(1).Text = Login(0)
                 f.Controls.OfType(Of TextBox)()(0).Text = Login(1)
+                ' In a process of its own, the window that stays for normal use is told and closed.
+                If Osobny_Proces Then AddHandler f.Owner.Shown, AddressOf Zglos_Okno
                 CType(f.Controls("Button_OK"), Button).PerformClick()
             Case "JK_Komunikat"
                 Komunikaty.Add(f.Controls.OfType(Of Label)().First.Text)
@@ -80,6 +85,11 @@ Public Module Pomocnik
                 CType(f, JK_Form_Wprowadz).TextBox.Text = Tekst
                 f.DialogResult = If(Tekst Is Nothing, DialogResult.Cancel, DialogResult.OK)
         End Select
+    End Sub
+
+    Private Sub Zglos_Okno(sender As Object, e As EventArgs)
+        Console.WriteLine("OKNO")
+        CType(sender, Form).BeginInvoke(New Action(AddressOf CType(sender, Form).Close))
     End Sub
 
     ''' <summary>Runs the action on the thread of the forms and gives back what it throws.</summary>
