@@ -12,13 +12,14 @@ INSERT INTO cdn.Bazy VALUES (1, 'Firma', 'CDN_Firma', 0), (2, 'Archiwum', 'CDN_A
 -- The sign-in service's plain stand-in: operators, and their values of the program's parameters.
 CREATE TABLE JK_Operatorzy (Ope_Kod citext PRIMARY KEY, Ope_Haslo text);
 CREATE TABLE JK_Operatorzy_Parametry (Ope_Kod citext, Par_Nazwa text, Par_Wartosc text);
-INSERT INTO JK_Operatorzy VALUES ('ADMIN', 'admin1'), ('KASJER', 'kasjer1');
+INSERT INTO JK_Operatorzy VALUES ('ADMIN', 'admin1'), ('KASJER', 'kasjer1'), ('GOSC', 'gosc1');
 INSERT INTO JK_Operatorzy_Parametry VALUES
  ('ADMIN', 'Czy operator jest administratorem <Tak / Nie>', 'Tak'),
  ('ADMIN', 'Czy operator widzi ceny <Tak/Nie>', 'Tak'),
  ('KASJER', 'Czy operator jest administratorem <Tak / Nie>', 'Nie'),
  ('KASJER', 'Czy operator widzi ceny <Tak/Nie>', 'Nie'),
- ('KASJER', 'Lista dostępnych typów dokumentów (puste - wszystkie dostępne)<PW;PZ;Cennik;WZ>', 'PZ;WZ');
+ ('KASJER', 'Lista dostępnych typów dokumentów (puste - wszystkie dostępne)<PW;PZ;Cennik;WZ>', 'PZ;WZ'),
+ ('GOSC', 'Lista dostępnych typów dokumentów (puste - wszystkie dostępne)<PW;PZ;Cennik;WZ>', 'ZD');
 
 \connect CDN_Firma
 CREATE EXTENSION citext;

@@ -25,6 +25,7 @@ Public Module Pomocnik
         Ustawienia(False)
         JK_Rejestry.Rejestr_Zapisz("Typ drukarki <ZEBRA/DATAMAX/GODEX>", Environment.GetEnvironmentVariable("DRUKARKA"))
         If Environment.GetEnvironmentVariable("DRUKARKA") = "GODEX" Then JK_Rejestry.Rejestr_Zapisz("Ścieżka do drukarki", "godex")
+        If Environment.GetEnvironmentVariable("OPERATOR") <> "" Then Logowania.Enqueue(Environment.GetEnvironmentVariable("OPERATOR").Split("/"c))
         Odpowiadaj()
         Osobny_Proces = True
         GetType(Form_Zebra).Assembly.EntryPoint.Invoke(Nothing, New Object() {args})

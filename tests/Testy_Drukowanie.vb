@@ -141,9 +141,10 @@ Public Class Testy_Drukowanie
     End Sub
 
     ''' <summary>The program in a process of its own: this assembly's Main with the arguments.</summary>
-    Private Function Program(Argumenty As String, Optional Drukarka_Typ As String = "ZEBRA") As String
+    Public Shared Function Program(Argumenty As String, Optional Drukarka_Typ As String = "ZEBRA", Optional Operator_Haslo As String = "") As String
         Dim Proces As New Process With {.StartInfo = New ProcessStartInfo("mono", """" & IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "TORVITRO.Testy.exe") & """ " & Argumenty) With {.UseShellExecute = False, .RedirectStandardOutput = True, .StandardOutputEncoding = Text.Encoding.UTF8}}
         Proces.StartInfo.EnvironmentVariables("DRUKARKA") = Drukarka_Typ
+        Proces.StartInfo.EnvironmentVariables("OPERATOR") = Operator_Haslo
         Proces.Start()
         Dim Zakonczony As Boolean = Proces.WaitForExit(60000)
         If Not Zakonczony Then Proces.Kill()

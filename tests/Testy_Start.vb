@@ -36,4 +36,30 @@ Public Class Testy_Start
         Zamknij(Okno)
     End Sub
 
+    <Fact>
+    Public Sub Operator_Bez_Zadnego_Typu_Konczy_Program()
+        Dim Wyjscie = Testy_Drukowanie.Program("", Operator_Haslo:="GOSC/gosc1")
+        Assert.Contains("Brak dostępnych typów dokumentów do drukowania!", Wyjscie)
+        Assert.DoesNotContain("OKNO", Wyjscie)
+    End Sub
+
+    <Fact>
+    Public Sub Zapamietany_Typ_Sortowanie_I_Filtry_Dat_Z_Ustawien()
+        JK_Rejestry.Rejestr_Zapisz("Wybrany typ dokumentu", "RB_PZ")
+        JK_Rejestry.Rejestr_Zapisz("Sortowanie_kolumna", "DGV_Dokument")
+        JK_Rejestry.Rejestr_Zapisz("Sortowanie_kolumna1", "Descending")
+        JK_Rejestry.Rejestr_Zapisz("Pokazuj dokumenty z datą od dzisiaj minus ilość dni", "30")
+        Dim Okno = Otworz()
+        NaUI(Sub()
+                 Assert.True(K(Of RadioButton)(Okno, "RB_PZ").Checked)
+                 Assert.Equal({"PZ/2/2026", "PZ/1/2026"}, Kolumna(Okno.DGV_Dok, "DGV_Dokument"))
+             End Sub)
+        Zamknij(Okno)
+        JK_Rejestry.Rejestr_Zapisz("Dodatkowy filtr dokumentów", "")
+        JK_Rejestry.Rejestr_Zapisz("Pokazuj dokumenty z datą większą od", Format(Today.AddDays(-5), "yyyy-MM-dd"))
+        Okno = Otworz()
+        NaUI(Sub() Assert.Equal({"PZ/3/2026", "PZ/1/2026"}, Kolumna(Okno.DGV_Dok, "DGV_Dokument")))
+        Zamknij(Okno)
+    End Sub
+
 End Class

@@ -38,9 +38,11 @@ Public Module Module_JK_Tabele
             JK_Komunikat(_Tlo.Czerwone, _Ikona.Blad, "Błąd SQL", ex.Message & "||" & _Sql)
             Return New DataTable
         End Try
-        ' PostgreSQL gives the names in lower case: they get back the case that the SQL wrote.
+        ' PostgreSQL gives the names in lower case: they get back the case that the SQL wrote, as a
+        ' select-list item first.
         For Each Kolumna As DataColumn In Tabela.Columns
-            Dim pom_nazwa As Match = Regex.Match(_Sql, "(?<!\w)" & Regex.Escape(Kolumna.ColumnName) & "(?!\w)", RegexOptions.IgnoreCase)
+            Dim pom_nazwa As Match = Regex.Match(_Sql, "(?<!\w)" & Regex.Escape(Kolumna.ColumnName) & "(?=\s*(,|FROM\b|$))", RegexOptions.IgnoreCase)
+            If Not pom_nazwa.Success Then pom_nazwa = Regex.Match(_Sql, "(?<!\w)" & Regex.Escape(Kolumna.ColumnName) & "(?!\w)", RegexOptions.IgnoreCase)
             If pom_nazwa.Success Then Kolumna.ColumnName = pom_nazwa.Value
         Next
         Return Tabela
