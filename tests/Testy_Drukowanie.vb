@@ -158,7 +158,7 @@ Public Class Testy_Drukowanie
         Assert.DoesNotContain("OKNO", Wyjscie)
         Assert.StartsWith("^XA", Wydruk())
         Assert.Contains("^FDWoda mineralna 0,5l^FS", Wydruk())
-        Assert.Contains("^FDKaucja B.plastik 0,50^FS", Wydruk())
+        Assert.Contains("^FD2.00 PLN^FS", Wydruk())
         Assert.Contains("Brak dokumentu o ID = 999", Program("Firma TORVITRO.txt 999"))
         Assert.Contains("OKNO", Program("Firma TORVITRO.txt 999"))
         Assert.Contains("Błędna ilość parametrów wejściowych!", Program("Firma 1"))
