@@ -53,7 +53,7 @@ Public Module Module_JK_Tabele
     ''' (sub-)select; nvarchar becomes varchar; CONVERT(nvarchar(n), x, 120) becomes to_char;
     ''' DateAdd(day, …) names its part as a text.
     ''' </summary>
-    Public Function Zamien_TSQL(_Sql As String) As String
+    Private Function Zamien_TSQL(_Sql As String) As String
         _Sql = Regex.Replace(_Sql, "\bCONVERT\(\s*nvarchar\(\d+\)\s*,\s*([^,()]+?)\s*,\s*120\s*\)", "to_char($1, 'YYYY-MM-DD HH24:MI:SS')", RegexOptions.IgnoreCase)
         _Sql = Regex.Replace(_Sql, "\bnvarchar\b", "varchar", RegexOptions.IgnoreCase)
         _Sql = Regex.Replace(_Sql, "\bDateAdd\(\s*day\s*,", "DateAdd('day',", RegexOptions.IgnoreCase)
