@@ -36,6 +36,7 @@ Partial Public Class Form_Zebra
             ' label path.
             Dim sr As New System.IO.StreamReader(Rejestr_Odczytaj("Ścieżka do etykiet", False).ToString() & If(InStrRev(Rejestr_Odczytaj("Ścieżka do etykiet", False).ToString(), "\") = 1, "", "\") & __OPT_Baza & "\" & ComboBox_Etykieta.Text, kodowanie)
             Dim NOWA_Etykieta As String = sr.ReadToEnd()
+            sr.Close()
 
             Dim Tekst As String
 
@@ -57,7 +58,7 @@ Partial Public Class Form_Zebra
                 _EAN128_dodatkowy_DOK = Rejestr_Odczytaj("Pole podstawiane jako @@EAN128_DOK@@ (z dokumentu)", False).ToString.Trim
 
                 ' The optional column from the settings is aliased as _EAN128_dodatkowy_DOK so
-                ' that @@EAN128_DOK@@ can read it.
+                ' that @@EAN128_DOK@@ can read it. Without it, @@EAN128_DOK@@ is emptied.
                 Dim TBL_DOK As DataTable = Tabela_Select(IIf(_EAN128_dodatkowy_DOK.Trim <> "", _EAN128_dodatkowy_DOK & " as _EAN128_dodatkowy_DOK, ", "") & "Knt_Kod, Knt_Nip, Knt_Nazwa1, TrN_DataDok, TrN_NumerPelny, TrN_Opis", "CDN.TraNag INNER JOIN CDN.Kontrahenci ON CDN.TraNag.TrN_OdbID = CDN.Kontrahenci.Knt_KntId", "trn_trnid=" & DGV_Dok.SelectedRows(0).Cells("DGV_DokumentID").Value, "", False, 0)
 
                 NOWA_Etykieta = Replace(NOWA_Etykieta, "@@knt@@", Drukarka_Kodowanie(TBL_DOK.Rows(0).Item("Knt_Kod") & "") & "")
@@ -65,7 +66,7 @@ Partial Public Class Form_Zebra
                 NOWA_Etykieta = Replace(NOWA_Etykieta, "@@nr_dok@@", Drukarka_Kodowanie(TBL_DOK.Rows(0).Item("TrN_NumerPelny") & "") & "")
                 NOWA_Etykieta = Replace(NOWA_Etykieta, "@@d_dok@@", Drukarka_Kodowanie(TBL_DOK.Rows(0).Item("TrN_DataDok") & "") & "")
 
-                NOWA_Etykieta = Replace(NOWA_Etykieta, "@@EAN128_DOK@@", Drukarka_Kodowanie(TBL_DOK.Rows(0).Item("_EAN128_dodatkowy_DOK") & ""))
+                NOWA_Etykieta = Replace(NOWA_Etykieta, "@@EAN128_DOK@@", Drukarka_Kodowanie(If(_EAN128_dodatkowy_DOK <> "", TBL_DOK.Rows(0).Item("_EAN128_dodatkowy_DOK"), "") & ""))
 
                 Dim ON0, ON1, ON2, ON3, ON4, ON5, ON6, ON7, ON8, ON9 As String
 
@@ -302,8 +303,9 @@ Partial Public Class Form_Zebra
 
                             'jm z pozycji dokumentu
                             For Each R_TRE_INFO As DataRow In TBL_TRE_INFO.Rows()
-                                ' If no item row is found, @@de_jm@@ stays in the label.
-                                Tekst = Tekst.Replace("@@de_jm@@", Drukarka_Kodowanie(R_TRE_INFO("TrE_Jm")))
+                                ' If no item row is found, @@de_jm@@ stays in the label. Price-list
+                                ' rows carry product IDs, so no item row is theirs.
+                                If RB_Cennik.Checked = False Then Tekst = Tekst.Replace("@@de_jm@@", Drukarka_Kodowanie(R_TRE_INFO("TrE_Jm")))
                             Next
 
                             Dim Twr_ID As Integer = R_ELEM.Cells("DGV_Elem_ID").Value

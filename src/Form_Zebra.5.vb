@@ -15,8 +15,9 @@ Partial Public Class Form_Zebra
     Private Sub Wydruk_Etykiety(_etykieta As String, _Ile_Razy As Integer)
         Dim pom_Sciezka_Temp As String = System.IO.Path.GetTempPath
         Dim pom_Zapisano As Boolean = False
-        ' Any exception while creating or writing the file is swallowed and the write is tried
-        ' again; the loop ends only after Close succeeds.
+        Dim pom_Proby As Integer = 0
+        ' An exception while creating or writing the file is swallowed and the write is tried
+        ' again after 100 ms; the 50th failure goes on to the caller, which shows it.
         Do Until pom_Zapisano = True
             Try
                 Dim fsEtykieta As FileStream
@@ -35,7 +36,9 @@ Partial Public Class Form_Zebra
                 fsEtykieta.Write(buforEtykieta, 0, buforEtykieta.Length)
                 fsEtykieta.Close()
                 pom_Zapisano = True
-            Catch ex As Exception
+            Catch ex As Exception When pom_Proby < 49
+                pom_Proby += 1
+                Threading.Thread.Sleep(100)
             End Try
         Loop
 
@@ -70,6 +73,7 @@ Partial Public Class Form_Zebra
             Next
             ' Output is read from the most recently started run only.
             Dim z As String = Proc.StandardOutput.ReadToEnd
+            Proc.Dispose()
         Catch ex As Exception
             Form_Status_Dodaj_Opis_Debug("#CBłąd! (Wydruk_Etykiety) => " & ex.Message, False, "", False)
         End Try

@@ -396,8 +396,8 @@ Partial Public Class Form_Zebra
                         End If
 
                         ' Single quotes in the search text are doubled so they stay inside the
-                        ' LIKE literal.
-                        pom_where = pom_where & " Convert( " & DGV_Elem.Columns(pom).DataPropertyName & " , 'System.String') like '%" & TextBox_SzukajElem.Text.Trim.Replace("'", "''") & "%' "
+                        ' LIKE literal, and *, %, [ and ] are bracketed so they match themselves.
+                        pom_where = pom_where & " Convert( " & DGV_Elem.Columns(pom).DataPropertyName & " , 'System.String') like '%" & System.Text.RegularExpressions.Regex.Replace(TextBox_SzukajElem.Text.Trim.Replace("'", "''"), "[\[\]*%]", "[$0]") & "%' "
 
                     End If
                 End If

@@ -47,12 +47,19 @@ Public Class Testy_Drukowanie
             "jm=szt|szt|opak 1 = 12 szt|o=Mleko pasteryzowane, po o|twarciu przechowywac w lo|dowce" & vbCrLf &
             "e=czerwony|||t=@@T_ATR_KOLOR_ATR_T@@|@@T_ATR_DATA_WAZN_ATR_T@@|@@T_ATR_NIC_ATR_T@@" & vbCrLf &
             "jpk=GTU_01|sww=@@sww@@|sql=12345|w=", Wydruk())
+        JK_Rejestry.Rejestr_Zapisz("Pole podstawiane jako @@EAN128_DOK@@ (z dokumentu)", "")
+        IO.File.Delete(Drukarka)
+        Drukuj(Okno_Dokumentu("PZ"))
+        Assert.Empty(Komunikaty)
+        Assert.StartsWith("knt=KOWALSKI|Jan Kowalski|nr=PZ/1/2026|d=" & CStr(Today.AddDays(-1)) & "|e128d=" & vbCrLf & "od=", Wydruk())
     End Sub
 
     <Fact>
     Public Sub Etykieta_Z_Cennika_Z_Ogonkami_Dla_Drukarki()
         JK_Rejestry.Rejestr_Zapisz("Czy ogonki", "Tak")
         Dim Okno = Otworz()
+        ' A document item whose id is the product's own: its unit is not the product's.
+        Module_JK_Tabele.Tabela_WykonajPolecenie_ExecuteReader("INSERT INTO cdn.TraElem (TrE_TrEID, TrE_TwrId, TrE_Jm) VALUES (@p0, @p1, @p2)", False, 0, {1, 3, "kg"})
         NaUI(Sub()
                  K(Of RadioButton)(Okno, "RB_Cennik").Checked = True
                  K(Of RadioButton)(Okno, "RB_Ilosc_Z_Reka").Checked = True
@@ -61,6 +68,7 @@ Public Class Testy_Drukowanie
                  Okno.Button_Filtruj.PerformClick()
              End Sub)
         Drukuj(Okno)
+        Module_JK_Tabele.Tabela_WykonajPolecenie_ExecuteReader("DELETE FROM cdn.TraElem WHERE TrE_TrEID = @p0", False, 0, {1})
         Dim l = Text.Encoding.GetEncoding("windows-1252").GetString({&H88})
         Assert.Empty(Komunikaty)
         Assert.Contains("knt=@@knt@@|@@knt_n@@|nr=@@nr_dok@@", Wydruk())
@@ -82,6 +90,24 @@ Public Class Testy_Drukowanie
         Tekst = Nothing
         Drukuj(Okno_Dokumentu("WZ"))
         Assert.EndsWith("|w=", Wydruk())
+    End Sub
+
+    <Fact>
+    Public Sub Niezapisany_Plik_Etykiety_Konczy_Sie_Komunikatem()
+        Dim Plik = IO.Path.Combine(IO.Path.GetTempPath(), "etykieta.txt")
+        IO.File.Delete(Plik)
+        IO.Directory.CreateDirectory(Plik)
+        ' Without an end to the tries the folder goes after 20 s, and the label is printed.
+        Dim Zegar As New Threading.Timer(Sub() If IO.Directory.Exists(Plik) Then IO.Directory.Delete(Plik), Nothing, 20000, -1)
+        Try
+            Drukuj(Okno_Dokumentu("PZ"))
+        Finally
+            Zegar.Dispose()
+            If IO.Directory.Exists(Plik) Then IO.Directory.Delete(Plik)
+        End Try
+        Assert.Equal(1, Komunikaty.Count)
+        Assert.Contains(Plik, Komunikaty(0))
+        Assert.Equal("", Wydruk())
     End Sub
 
     <Fact>

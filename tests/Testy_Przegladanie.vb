@@ -77,7 +77,7 @@ Public Class Testy_Przegladanie
                  Okno.DGV_Dok.Rows(0).Selected = True
                  Assert.Equal({"MLEKO1", "WODA05", "PIWO"}, Kolumna(Okno.DGV_Elem, "DGV_Elem_Kod"))
                  Dim Szukaj = K(Of TextBox)(Okno, "TextBox_SzukajElem")
-                 For Each Wzor In {"woda05", "PIWO jasne", "5900000000011"}
+                 For Each Wzor In {"woda05", "PIWO jasne", "5900000000011", "2%"}
                      Szukaj.Text = Wzor
                      Okno.Button_Filtruj.PerformClick()
                      Assert.Equal(1, Okno.DGV_Elem.Rows.Count)
