@@ -56,7 +56,7 @@ CREATE TABLE cdn.Magazyny (Mag_MagId int PRIMARY KEY, Mag_Symbol citext, Mag_Nie
 CREATE TABLE cdn.TwrIlosci (TwI_TwIId serial PRIMARY KEY, TwI_TwrId int, TwI_MagId int, TwI_Data timestamp, TwI_Ilosc numeric(18,4), TwI_Rezerwacje numeric(18,4) DEFAULT 0,
  TwI_Braki numeric(18,4) DEFAULT 0, TwI_Zamowienia numeric(18,4) DEFAULT 0);
 
--- The three functions that Funkcje_SQL (Form_Zebra.3.vb) creates on SQL Server: the latest stock
+-- The three functions that Funkcje_SQL creates on SQL Server: the latest stock
 -- row of the item in the warehouse up to the date; the scalar ones give NULL for zero.
 CREATE FUNCTION dbo.JK_Dostepne_MAG_TWR(_Data varchar, _MAG_ID int, _Twr_ID int)
  RETURNS TABLE (TwrId int, MagId int, Kod citext, Dostepne numeric, Ilosc numeric, Braki numeric, Rezerwacje numeric, Zamowienia numeric, MagSymbol citext) LANGUAGE sql STABLE AS
