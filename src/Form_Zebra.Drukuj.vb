@@ -554,13 +554,13 @@ Partial Public Class Form_Zebra
                             ' When the setting is "T", text is asked for on every handled row.
                             ' Cancelling, or the setting being off, empties the tag.
                             If czy_pytac = "T" Then
-                                Dim FORM_zap_ilosc As New JK_Bibliotekax_4.JK_Form_Wprowadz
-                                FORM_zap_ilosc.Label.Text = "Wprowadź tekst do wydruku"
-                                FORM_zap_ilosc.TextBox.Focus()
+                                Dim FORM_zap_tekst As New JK_Bibliotekax_4.JK_Form_Wprowadz
+                                FORM_zap_tekst.Label.Text = "Wprowadź tekst do wydruku"
+                                FORM_zap_tekst.TextBox.Focus()
 
-                                FORM_zap_ilosc.ShowDialog(Me)
-                                If FORM_zap_ilosc.DialogResult = Windows.Forms.DialogResult.OK Then
-                                    Tekst = Replace(Tekst, "@@WARTOSC@@", Drukarka_Kodowanie(FORM_zap_ilosc.TextBox.Text & "") & "")
+                                FORM_zap_tekst.ShowDialog(Me)
+                                If FORM_zap_tekst.DialogResult = Windows.Forms.DialogResult.OK Then
+                                    Tekst = Replace(Tekst, "@@WARTOSC@@", Drukarka_Kodowanie(FORM_zap_tekst.TextBox.Text & "") & "")
                                 Else
 
                                     Tekst = Replace(Tekst, "@@WARTOSC@@", "")

@@ -17,12 +17,10 @@ Partial Public Class Form_Zebra
 
             If DGV_Dok.SelectedRows.Count > 0 Then
                 DGV_Elem.Columns("DGV_Elem_LP").Visible = True
-                Dim pom As String = "TrE_Lp, "
-
                 ' An outer case returns an empty string for kind 0. Any other kind gets a label
                 ' and the amount. A kind outside 1 to 3 still gets ": " plus the amount, because
                 ' the inner ELSE gives only an empty label.
-                pom = "TrE_Lp, " & _
+                Dim pom As String = "TrE_Lp, " & _
                     " case when Twr_SystemKaucyjnyRodzaj=0 then '' else " & _
                     "CASE Twr_SystemKaucyjnyRodzaj " & _
                     "WHEN 0 THEN '' " & _
@@ -373,20 +371,20 @@ Partial Public Class Form_Zebra
 
         If _Elem = True Then
 
-            Dim z As Boolean = 0
+            Dim pom_znaleziona As Boolean = False
             For Each k As String In DGV_Elem_Filtrowanie
 
                 For Each c As DataGridViewColumn In DGV_Elem.Columns
 
                     If c.HeaderText = k Then
                         pom = c.Name
-                        z = True
+                        pom_znaleziona = True
                         Exit For
                     End If
 
                 Next
 
-                If z = True Then
+                If pom_znaleziona = True Then
                     If DGV_Elem.Columns(pom).Visible = True AndAlso DGV_Elem.Columns(pom).DataPropertyName.Trim <> "" Then
 
                         If pom_where.Trim <> "" Then

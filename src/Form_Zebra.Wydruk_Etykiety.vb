@@ -72,7 +72,7 @@ Partial Public Class Form_Zebra
                 End Try
             Next
             ' Output is read from the most recently started run only.
-            Dim z As String = Proc.StandardOutput.ReadToEnd
+            Proc.StandardOutput.ReadToEnd()
             Proc.Dispose()
         Catch ex As Exception
             Form_Status_Dodaj_Opis_Debug("#CBłąd! (Wydruk_Etykiety) => " & ex.Message, False, "", False)
